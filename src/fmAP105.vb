@@ -8,6 +8,8 @@ Public Class fmAP105
     Const mcAUTONOTE_TYPE As Integer = 1001
 
     Private FFGITEM As FitsGrid
+    ' One tooltip for lblProgID, so that a click replaces the text shown at start.
+    Friend ToolTip1 As New ToolTip
     Dim msSQLMenuItem As String
     Dim mvSQLMenuItemExt As String
 
@@ -37,7 +39,6 @@ Public Class fmAP105
 
         DoEvents()
         Dim FFGMENU As FitsGrid
-        Dim ToolTip1 As New ToolTip
         ToolTip1.SetToolTip(Me.lblProgID, App.UpdateDate)
 
         Call initCaption(Me, blnLoadLang:=False)
@@ -205,7 +206,6 @@ L1:
         ' The tooltip shows when the running program file was created.
         vsInfo = My.Computer.FileSystem.GetFileInfo(vsDirectory & "\" & vsFilename)
         vs2 = vsInfo.CreationTime
-        Dim ToolTip1 As New ToolTip
         ToolTip1.SetToolTip(lblProgID, vs2)
 
 L0:
