@@ -40,15 +40,7 @@ Public Class TestDB
 
     ''' <summary>Runs psSQL with pvValues as its parameters @p0, @p1, ...</summary>
     Public Shared Sub Exec(ByVal psSQL As String, ByVal ParamArray pvValues() As Object)
-        Using cn As New NpgsqlConnection(ConnStr)
-            cn.Open()
-            Using cmd As New NpgsqlCommand(psSQL, cn)
-                For i As Integer = 0 To pvValues.Length - 1
-                    cmd.Parameters.AddWithValue("p" & i, pvValues(i))
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
+        Call New FitsConnection(ConnStr).Query(psSQL, pvValues)
     End Sub
 
     Public Shared Sub AddType(ByVal typeNo As Integer, ByVal typeName As String, ByVal cap1 As String, ByVal cap2 As String)
