@@ -10,46 +10,31 @@ Public Class FitsGrid
         mGrid = grid
     End Sub
 
-    Public Property FormatString As String
-        Get
-            Return mGrid.FormatString
-        End Get
+    Public WriteOnly Property FormatString As String
         Set(ByVal value As String)
             mGrid.FormatString = value
         End Set
     End Property
 
-    Public Property ExplorerBar As ExplorerBarSettings
-        Get
-            Return mGrid.ExplorerBar
-        End Get
+    Public WriteOnly Property ExplorerBar As ExplorerBarSettings
         Set(ByVal value As ExplorerBarSettings)
             mGrid.ExplorerBar = value
         End Set
     End Property
 
-    Public Property SelectionMode As SelModeSettings
-        Get
-            Return mGrid.SelectionMode
-        End Get
+    Public WriteOnly Property SelectionMode As SelModeSettings
         Set(ByVal value As SelModeSettings)
             mGrid.SelectionMode = value
         End Set
     End Property
 
-    Public Property Editable As EditableSettings
-        Get
-            Return mGrid.Editable
-        End Get
+    Public WriteOnly Property Editable As EditableSettings
         Set(ByVal value As EditableSettings)
             mGrid.Editable = value
         End Set
     End Property
 
-    Public Property ColHidden(ByVal col As Integer) As Boolean
-        Get
-            Return mGrid.ColHidden(col)
-        End Get
+    Public WriteOnly Property ColHidden(ByVal col As Integer) As Boolean
         Set(ByVal value As Boolean)
             mGrid.ColHidden(col) = value
         End Set

@@ -30,10 +30,7 @@ Public Class frmVSPBlank
         End Set
     End Property
 
-    Public Property fvProgID As String
-        Get
-            Return msProgID
-        End Get
+    Public WriteOnly Property fvProgID As String
         Set(ByVal value As String)
             msProgID = value
             Text = Trim(value & " " & msHeader)
