@@ -773,6 +773,7 @@ L1:
 L0:
         On Error Resume Next
         Me.Cursor = Cursors.Default
+        vspr.Dispose()
         Exit Sub
 L1:
         ErrorProc("PrintMenu8cm")
@@ -901,6 +902,7 @@ L0:
         On Error Resume Next
         Me.Cursor = Cursors.Default
         Me.Enabled = True
+        vspr.Dispose()
 
         Exit Sub
 L1:
