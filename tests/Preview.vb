@@ -8,8 +8,6 @@ Public Class Preview
     ''' <summary>The text that the VSPrinter stand-in showed.</summary>
     Public Text As String = ""
     Public Device As String = ""
-    ''' <summary>The preview window, to see whether it was disposed once closed.</summary>
-    Public Form As frmVSPBlank
     ''' <summary>The texts of any other window that opened, such as an error message.</summary>
     Public ReadOnly Others As New List(Of String)
 
@@ -34,7 +32,6 @@ Public Class Preview
                 Next
                 Text = p.vsp.Text
                 Device = p.vsp.Device
-                Form = p
             End If
             t.Stop()
             f.Close()

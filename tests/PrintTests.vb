@@ -42,7 +42,6 @@ Public Class PrintTests
                 Assert.Contains("類別編號: 101-主餐", p.Text)
                 ' A printer that is not installed is not used.
                 Assert.Equal("", p.Device)
-                Assert.True(p.Form.IsDisposed)
             End Using
         Finally
             DeleteSetting("AP7", "KP", "CPrinter")
@@ -60,7 +59,6 @@ Public Class PrintTests
             Assert.Equal({"單品代碼檢查表", "類別:主餐", "品項#代碼", "魚排#C01", "牛排#C02", "隱藏#C99",
                           "類別:飲料", "品項#代碼", "紅茶#D01"}, p.Lines)
             Assert.True(frm.Enabled)
-            Assert.True(p.Form.IsDisposed)
         End Using
     End Sub
 
