@@ -254,9 +254,9 @@ L1:
         Dim vTitle As Object
         Dim s As Object
         Dim rs As FitsRS, rs2 As FitsRS
-        Dim v1, v2, v3, v4, v5, v6 As Object
-        Dim v7, v8 As Object
-        Dim cap2, cap3, v9, v10, v11, vKP, vKP2 As Object
+        Dim vPrice1Cap, vItemCode, vItemNo, vItemName, vPrice1, vPrice2 As Object
+        Dim vPrice3, vTypeName As Object
+        Dim cap2, cap3, vTypeNo, vPrice2Cap, vPrice3Cap, vKP, vKP2 As Object
         Dim vItemType, vRemark, vKPType As Object
         Dim vOpenCode As Object
         Dim vSubName, vSubKP, vSubPrice, vSubType As String
@@ -309,17 +309,17 @@ L1:
                     GoTo 55
                 End If
 
-                v9 = fgMenu.Item(x, FGMENU_TypeNo)
-                v8 = fgMenu.Item(x, FGMENU_TypeName)
+                vTypeNo = fgMenu.Item(x, FGMENU_TypeNo)
+                vTypeName = fgMenu.Item(x, FGMENU_TypeName)
 
-                v1 = fgMenu.Item(x, FGMENU_Price1Cap)
-                v10 = fgMenu.Item(x, FGMENU_Price2Cap)
-                v11 = fgMenu.Item(x, FGMENU_Price3Cap)
+                vPrice1Cap = fgMenu.Item(x, FGMENU_Price1Cap)
+                vPrice2Cap = fgMenu.Item(x, FGMENU_Price2Cap)
+                vPrice3Cap = fgMenu.Item(x, FGMENU_Price3Cap)
 
-                s = "No.#" & v8
-                s = s & "#" & v1
-                s = s & "#" & v10
-                s = s & "#" & v11
+                s = "No.#" & vTypeName
+                s = s & "#" & vPrice1Cap
+                s = s & "#" & vPrice2Cap
+                s = s & "#" & vPrice3Cap
                 s = s & _T("#備註;")
 
                 vspr.AddFGLine(s)
@@ -340,7 +340,7 @@ L1:
                     ' Val turns the grid text into a number, so the query gets a numeric literal.
                     ' Text that does not start with digits becomes 0.
                     vSQL = "Select * from MenuNote" & _
-                        " Where TypeNo = " & Val(v9)
+                        " Where TypeNo = " & Val(vTypeNo)
                     vSQL &= " Order By ListNo"
                     rs = goFC.Execute(vSQL)
 
@@ -366,18 +366,18 @@ L1:
 
                 vSQL = "select * "
                 vSQL &= " FROM MENUITEM"
-                vSQL &= " Where TypeNo = " & Val(v9)
+                vSQL &= " Where TypeNo = " & Val(vTypeNo)
                 '-- by sequence
                 vSQL &= " order by ItemNo "
                 rs2 = goFC.Execute(vSQL)
                 Do While Not rs2.EOF
-                    v4 = CStr(rs2.Item("ItemName") & "")
-                    v3 = CStr(rs2.Item("ItemNo") & "")
-                    v2 = CStr(rs2.Item("ItemCode") & "")
+                    vItemName = CStr(rs2.Item("ItemName") & "")
+                    vItemNo = CStr(rs2.Item("ItemNo") & "")
+                    vItemCode = CStr(rs2.Item("ItemCode") & "")
                     vOpenCode = CStr(rs2.Item("OpenCode") & "")
-                    v5 = Val(CStr(rs2.Item("Price1") & ""))
-                    v6 = Val(CStr(rs2.Item("Price2") & ""))
-                    v7 = Val(CStr(rs2.Item("Price3") & ""))
+                    vPrice1 = Val(CStr(rs2.Item("Price1") & ""))
+                    vPrice2 = Val(CStr(rs2.Item("Price2") & ""))
+                    vPrice3 = Val(CStr(rs2.Item("Price3") & ""))
 
                     ' Items numbered 900 or more are left off the printed menu. MoveNext must come
                     ' before Continue Do, or the loop would read the same row forever.
@@ -387,17 +387,17 @@ L1:
                     End If
                     ' A second or third price of 0 or 0.01 prints as an empty cell. Val turns an
                     ' empty field into 0, so missing prices are blanked as well.
-                    If v6 = 0 Or v6 = 0.01 Then v6 = ""
-                    If v7 = 0 Or v7 = 0.01 Then v7 = ""
+                    If vPrice2 = 0 Or vPrice2 = 0.01 Then vPrice2 = ""
+                    If vPrice3 = 0 Or vPrice3 = 0.01 Then vPrice3 = ""
 
-                    s = v3 & "#" & v4
+                    s = vItemNo & "#" & vItemName
                     If vOpenCode = "Y" Then
                         s = s & _T("(時價)")
                     End If
-                    s = s & "#" & v5
+                    s = s & "#" & vPrice1
 
-                    s = s & "#" & v6
-                    s = s & "#" & v7
+                    s = s & "#" & vPrice2
+                    s = s & "#" & vPrice3
                     vItemType = CStr(rs2.Item("ItemType") & "")
                     If chkPrintType.Checked Then
                         vKPType = CStr(rs2.Item("KPType") & "")
@@ -419,7 +419,7 @@ L1:
                         s = s & "#" & vItemType & vKP
                     Else
                         vRemark = CStr(rs2.Item("Remark") & "")
-                        s = s & "#" & v2 & "-" & vItemType
+                        s = s & "#" & vItemCode & "-" & vItemType
                     End If
                     s = s & ";"
 
@@ -441,7 +441,7 @@ L1:
                         Case "S1", "SN", "MM"
                             vSQL = "Select * From MenuItem"
                             vSQL &= " Where TypeNo >= " & Val("2101")
-                            vSQL &= "   and Remark = " & QuotStr(CStr(v4))
+                            vSQL &= "   and Remark = " & QuotStr(CStr(vItemName))
                             vSQL &= " order by TypeNo, CtrlFlag, itemno"
                             rs = goFC.Execute(vSQL)
                             Do While Not rs.EOF
@@ -530,9 +530,9 @@ L1:
         Dim vspr As frmVSPBlank
         Dim s As Object
         Dim rs As FitsRS, rs2 As FitsRS
-        Dim v1, v2, v3, v4, v5, v6 As Object
-        Dim v7, v8 As Object
-        Dim cap2, v9, v10, v11 As Object
+        Dim vPrice1Cap, vKPType, vItemCode, vItemName, vPrice1, vPrice2 As Object
+        Dim vPrice3, vTypeName As Object
+        Dim cap2, vTypeNo, vPrice2Cap, vPrice3Cap As Object
         Dim vItemType, vOpenCode As Object
         Dim vSubName, vSubKP, vSubPrice, vSubType As String
         Dim vcPrinter As String
@@ -583,21 +583,21 @@ L1:
                 End If
 
 
-                v9 = fgMenu.Item(x, FGMENU_TypeNo)
-                v8 = fgMenu.Item(x, FGMENU_TypeName)
+                vTypeNo = fgMenu.Item(x, FGMENU_TypeNo)
+                vTypeName = fgMenu.Item(x, FGMENU_TypeName)
 
                 ' Trim makes blank captions compare equal to "" in the header and price checks
                 ' below.
-                v1 = Trim(fgMenu.Item(x, FGMENU_Price1Cap))
-                v10 = Trim(fgMenu.Item(x, FGMENU_Price2Cap))
-                v11 = Trim(fgMenu.Item(x, FGMENU_Price3Cap))
+                vPrice1Cap = Trim(fgMenu.Item(x, FGMENU_Price1Cap))
+                vPrice2Cap = Trim(fgMenu.Item(x, FGMENU_Price2Cap))
+                vPrice3Cap = Trim(fgMenu.Item(x, FGMENU_Price3Cap))
 
                 .CurrentY = .CurrentY + 200
                 vspr.AddFGLine("")
                 .MarginLeft = 300
                 .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterBottom
                 .FontBold = True
-                s = _T("類別編號: ") & v9 & "-" & v8
+                s = _T("類別編號: ") & vTypeNo & "-" & vTypeName
                 .Paragraph = CStr(s)
                 .CurrentY = .CurrentY + 50
 
@@ -606,7 +606,7 @@ L1:
                     .FontBold = False
                     s = _T("口味備註:[")
                     vSQL = "Select * from MenuNote" & _
-                        " Where TypeNo = " & ValFS(CStr(v9))
+                        " Where TypeNo = " & ValFS(CStr(vTypeNo))
                     vSQL &= " Order By ListNo"
                     rs = goFC.Execute(vSQL)
 
@@ -632,19 +632,19 @@ L1:
                 .FontSize = 9
                 '-- MATCH OUR REPORT ON THE TOP OF THE PAGE
                 cap2 = "^1600#>1200#<900;"
-                s = "[" & v8 & "]#"
+                s = "[" & vTypeName & "]#"
                 ' The three price captions share one header cell. Captions "S", "L", "" give
                 ' "S/L", and an empty first caption prints the word 價格 instead.
-                If v1 = "" Then
+                If vPrice1Cap = "" Then
                     s = s & _T("價格")
                 Else
-                    s = s & v1
+                    s = s & vPrice1Cap
                 End If
-                If v10 <> "" Then
-                    s = s & "/" & v10
+                If vPrice2Cap <> "" Then
+                    s = s & "/" & vPrice2Cap
                 End If
-                If v11 <> "" Then
-                    s = s & "/" & v11
+                If vPrice3Cap <> "" Then
+                    s = s & "/" & vPrice3Cap
                 End If
 
                 s = s & _T("#備註;")
@@ -653,18 +653,18 @@ L1:
 
                 vSQL = "select * "
                 vSQL &= " FROM MENUITEM"
-                vSQL &= " Where TypeNo = " & ValFS(CStr(v9))
+                vSQL &= " Where TypeNo = " & ValFS(CStr(vTypeNo))
                 '-- by sequence
                 vSQL &= " order by ItemNo "
                 rs2 = goFC.Execute(vSQL)
                 Do While Not rs2.EOF
-                    v4 = CStr(rs2.Item("ItemName") & "")
-                    v3 = CStr(rs2.Item("ItemCode") & "")
+                    vItemName = CStr(rs2.Item("ItemName") & "")
+                    vItemCode = CStr(rs2.Item("ItemCode") & "")
 
                     vOpenCode = CStr(rs2.Item("OpenCode") & "")
-                    v5 = ValFS(CStr(rs2.Item("Price1") & ""))
-                    v6 = ValFS(CStr(rs2.Item("Price2") & ""))
-                    v7 = ValFS(CStr(rs2.Item("Price3") & ""))
+                    vPrice1 = ValFS(CStr(rs2.Item("Price1") & ""))
+                    vPrice2 = ValFS(CStr(rs2.Item("Price2") & ""))
+                    vPrice3 = ValFS(CStr(rs2.Item("Price3") & ""))
 
 
                     ' Same rule as the landscape print: ItemNo 900 and above is skipped, and the
@@ -675,40 +675,40 @@ L1:
                     End If
 
 
-                    If v6 = 0 Or v6 = 0.01 Then v6 = ""
-                    If v7 = 0 Or v7 = 0.01 Then v7 = ""
+                    If vPrice2 = 0 Or vPrice2 = 0.01 Then vPrice2 = ""
+                    If vPrice3 = 0 Or vPrice3 = 0.01 Then vPrice3 = ""
 
                     vItemType = CStr(rs2.Item("ItemType") & "")
                     If chkPrintType.Checked Then
-                        v2 = CStr(rs2.Item("KPType") & "")
+                        vKPType = CStr(rs2.Item("KPType") & "")
 
-                        If Not GetCodeDscp("KPTYPE", CStr(v2), vKP) Then
-                            vKP1 = v2
+                        If Not GetCodeDscp("KPTYPE", CStr(vKPType), vKP) Then
+                            vKP1 = vKPType
                         Else
-                            vKP1 = LeftFS(vKP, 3) & v2
+                            vKP1 = LeftFS(vKP, 3) & vKPType
                         End If
                     Else
                         ' Without kitchen departments, the last cell shows item code, remark and
                         ' type instead.
-                        vKP1 = v3 & rs2.Item("Remark") & "-" & vItemType
+                        vKP1 = vItemCode & rs2.Item("Remark") & "-" & vItemType
                     End If
                     ' Three cells: name, prices, and kitchen department or code.
                     cap2 = "<1600#>1200#<900;"
-                    s = v4
+                    s = vItemName
                     If vOpenCode = "Y" Then
                         s = s & _T("(時價)")
                     End If
 
 
-                    s = s & "#" & v5
+                    s = s & "#" & vPrice1
                     ' Second and third prices are added only when the category has a caption for
                     ' them, so each price cell matches the header. With captions "S/L" and prices
                     ' 100 and 150 the cell reads "100/150".
-                    If v10 <> "" Then
-                        s = s & "/" & v6
+                    If vPrice2Cap <> "" Then
+                        s = s & "/" & vPrice2
                     End If
-                    If v11 <> "" Then
-                        s = s & "/" & v7
+                    If vPrice3Cap <> "" Then
+                        s = s & "/" & vPrice3
                     End If
 
                     s = s & "#" & vKP1 & ";"
@@ -721,7 +721,7 @@ L1:
                         Case "S1", "SN", "MM"
                             vSQL = "Select * From MenuItem"
                             vSQL &= " Where TypeNo >= " & Val("2101")
-                            vSQL &= "   and Remark = " & QuotStr(CStr(v4))
+                            vSQL &= "   and Remark = " & QuotStr(CStr(vItemName))
                             vSQL &= " order by TypeNo, CtrlFlag, itemno"
                             rs = goFC.Execute(vSQL)
                             Do While Not rs.EOF
@@ -811,7 +811,7 @@ L1:
         vspr.ResetPage(2)
 
         Dim ss, sf, sLine As Object
-        Dim vTypeNo, vType As Object
+        Dim vTypeNo, vTypeName As Object
         Dim rs As FitsRS
         Dim vItemName, vItemCode As Object
         With vspr.vsp
@@ -856,7 +856,7 @@ L1:
                     GoTo 52
                 End If
                 vTypeNo = fgMenu.Item(i1, FGMENU_TypeNo)
-                vType = fgMenu.Item(i1, FGMENU_TypeName)
+                vTypeName = fgMenu.Item(i1, FGMENU_TypeName)
 
                 '-- list all items
                 vSQL = "select typeno , itemname , itemCode from menuitem "
@@ -870,7 +870,7 @@ L1:
 
                 .CurrentY = .CurrentY + 300
                 .TextAlign = VSPrinter8Lib.TextAlignSettings.taCenterBottom
-                sLine = _T("類別:") & vType
+                sLine = _T("類別:") & vTypeName
                 .Paragraph = CStr(sLine)
                 vspr.AddFGLine(sLine)
 
