@@ -101,7 +101,6 @@ L1:
     Private Sub lblDate_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblDate.DoubleClick
         On Error GoTo L1
         Dim s1 As String = ""
-        Dim s2 As String = ""
         ' Double-clicking the date opens the log file. A missing file is reported in lblMsg
         ' instead.
         If FileExists(gLOGFile) Then
@@ -122,7 +121,6 @@ L1:
     Private Sub lblMode_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblMode.DoubleClick
         On Error GoTo L1
         Dim s1 As String = ""
-        Dim s2 As String = ""
         ' Double-clicking the mode label opens the error file in the same way.
         If FileExists(gERRFile) Then
             OpenTxtFile(gERRFile)
@@ -199,14 +197,12 @@ L1:
         Dim vsFilePath As String
         Dim vsFilename As String
         Dim vsInfo As System.IO.FileInfo
-        Dim vs2 As Object
         vsDirectory = System.Windows.Forms.Application.StartupPath
         vsFilePath = System.Reflection.Assembly.GetExecutingAssembly.Location
         vsFilename = System.IO.Path.GetFileName(vsFilePath)
         ' The tooltip shows when the running program file was created.
         vsInfo = My.Computer.FileSystem.GetFileInfo(vsDirectory & "\" & vsFilename)
-        vs2 = vsInfo.CreationTime
-        ToolTip1.SetToolTip(lblProgID, vs2)
+        ToolTip1.SetToolTip(lblProgID, vsInfo.CreationTime)
 
 L0:
         On Error Resume Next
@@ -236,8 +232,6 @@ L1:
 
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         On Error GoTo L1
-        Dim s1 As String = ""
-        Dim s2 As String = ""
         PrintMenu()
 L0:
         On Error Resume Next
@@ -257,7 +251,7 @@ L1:
         Dim vPrice1Cap, vItemCode, vItemNo, vItemName, vPrice1, vPrice2 As Object
         Dim vPrice3, vTypeName As Object
         Dim cap2, cap3, vTypeNo, vPrice2Cap, vPrice3Cap, vKP, vKP2 As Object
-        Dim vItemType, vRemark, vKPType As Object
+        Dim vItemType, vKPType As Object
         Dim vOpenCode As Object
         Dim vSubName, vSubKP, vSubPrice, vSubType As String
         On Error GoTo L1
@@ -418,7 +412,6 @@ L1:
 
                         s = s & "#" & vItemType & vKP
                     Else
-                        vRemark = CStr(rs2.Item("Remark") & "")
                         s = s & "#" & vItemCode & "-" & vItemType
                     End If
                     s = s & ";"
@@ -513,8 +506,6 @@ L1:
     '-----------------------------------------------------------------------'
     Private Sub cmdPrintS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintS.Click
         On Error GoTo L1
-        Dim s1 As String = ""
-        Dim s2 As String = ""
         PrintMenu8cm()
 L0:
         On Error Resume Next
@@ -540,8 +531,6 @@ L1:
         Dim vKP1, vKP2 As Object
         On Error GoTo L1
 
-        Dim sTransDSCP As String = ""
-        Dim iiii As String = ""
         ' A printer named in the saved AP7/KP/CPrinter setting is used only when it is installed.
         ' A missing or unknown name leaves the default device.
         vcPrinter = GetSetting("AP7", "KP", "CPrinter")
@@ -786,9 +775,6 @@ L1:
 
         Dim vspr As frmVSPBlank
 
-        Dim t1 As String = ""
-
-        Dim t2 As String = ""
         Me.Cursor = Cursors.WaitCursor
         ' The form stays disabled while the report is built, so the button cannot start a second
         ' run. L0 re-enables it on both the normal and the error path.
