@@ -149,7 +149,7 @@ L1:
             Exit Sub
         End If
         Dim s As String
-        s = CStr(Format(Now(), "yyyy-MM-dd HH:mm:ss")) & vbTab & psType & vbTab & psMessage
+        s = Format(Now(), "yyyy-MM-dd HH:mm:ss") & vbTab & psType & vbTab & psMessage
         fgMenu.AddItem(s)
         WriteLog(psType & ":" & psMessage)
 L0:
@@ -264,7 +264,7 @@ L1:
             ' The landscape sheet flows the menu into two columns per page.
             .Columns = 2
             .PageBorder = VSPrinter8Lib.PageBorderSettings.pbAll
-            .Footer = CStr(_T("列印日期")) & ": " & CStr(Date.Now)
+            .Footer = _T("列印日期") & ": " & Date.Now
             .LineSpacing = 120
             .SpaceBefore = 70
             .HdrFontSize = 8
@@ -365,17 +365,17 @@ L1:
                 vSQL &= " order by ItemNo "
                 rs2 = goFC.Execute(vSQL)
                 Do While Not rs2.EOF
-                    vItemName = CStr(rs2.Item("ItemName") & "")
-                    vItemNo = CStr(rs2.Item("ItemNo") & "")
-                    vItemCode = CStr(rs2.Item("ItemCode") & "")
-                    vOpenCode = CStr(rs2.Item("OpenCode") & "")
-                    vPrice1 = Val(CStr(rs2.Item("Price1") & ""))
-                    vPrice2 = Val(CStr(rs2.Item("Price2") & ""))
-                    vPrice3 = Val(CStr(rs2.Item("Price3") & ""))
+                    vItemName = rs2.Item("ItemName") & ""
+                    vItemNo = rs2.Item("ItemNo") & ""
+                    vItemCode = rs2.Item("ItemCode") & ""
+                    vOpenCode = rs2.Item("OpenCode") & ""
+                    vPrice1 = Val(rs2.Item("Price1") & "")
+                    vPrice2 = Val(rs2.Item("Price2") & "")
+                    vPrice3 = Val(rs2.Item("Price3") & "")
 
                     ' Items numbered 900 or more are left off the printed menu. MoveNext must come
                     ' before Continue Do, or the loop would read the same row forever.
-                    If 900 <= Val(CStr(rs2.Item("ItemNo") & "")) Then
+                    If 900 <= Val(rs2.Item("ItemNo") & "") Then
                         rs2.MoveNext()
                         Continue Do
                     End If
@@ -392,9 +392,9 @@ L1:
 
                     s = s & "#" & vPrice2
                     s = s & "#" & vPrice3
-                    vItemType = CStr(rs2.Item("ItemType") & "")
+                    vItemType = rs2.Item("ItemType") & ""
                     If chkPrintType.Checked Then
-                        vKPType = CStr(rs2.Item("KPType") & "")
+                        vKPType = rs2.Item("KPType") & ""
 
                         ' When the kitchen code has no description, the raw code is used.
                         ' Otherwise the description is put in front of the code.
@@ -433,15 +433,15 @@ L1:
                         ' print.
                         Case "S1", "SN", "MM"
                             vSQL = "Select * From MenuItem"
-                            vSQL &= " Where TypeNo >= " & Val("2101")
+                            vSQL &= " Where TypeNo >= " & 2101
                             vSQL &= "   and Remark = " & QuotStr(CStr(vItemName))
                             vSQL &= " order by TypeNo, CtrlFlag, itemno"
                             rs = goFC.Execute(vSQL)
                             Do While Not rs.EOF
-                                vSubName = CStr(rs.Item("ItemName") & "")
-                                vSubType = CStr(rs.Item("ItemType") & "")
-                                vSubPrice = CStr(rs.Item("Price1") & "")
-                                vSubKP = CStr(rs.Item("KPType") & "")
+                                vSubName = rs.Item("ItemName") & ""
+                                vSubType = rs.Item("ItemType") & ""
+                                vSubPrice = rs.Item("Price1") & ""
+                                vSubKP = rs.Item("KPType") & ""
                                 ' Only the exact text "0" is blanked. A price stored as "0.00"
                                 ' still prints.
                                 If vSubPrice = "0" Then
@@ -647,18 +647,18 @@ L1:
                 vSQL &= " order by ItemNo "
                 rs2 = goFC.Execute(vSQL)
                 Do While Not rs2.EOF
-                    vItemName = CStr(rs2.Item("ItemName") & "")
-                    vItemCode = CStr(rs2.Item("ItemCode") & "")
+                    vItemName = rs2.Item("ItemName") & ""
+                    vItemCode = rs2.Item("ItemCode") & ""
 
-                    vOpenCode = CStr(rs2.Item("OpenCode") & "")
-                    vPrice1 = ValFS(CStr(rs2.Item("Price1") & ""))
-                    vPrice2 = ValFS(CStr(rs2.Item("Price2") & ""))
-                    vPrice3 = ValFS(CStr(rs2.Item("Price3") & ""))
+                    vOpenCode = rs2.Item("OpenCode") & ""
+                    vPrice1 = ValFS(rs2.Item("Price1") & "")
+                    vPrice2 = ValFS(rs2.Item("Price2") & "")
+                    vPrice3 = ValFS(rs2.Item("Price3") & "")
 
 
                     ' Same rule as the landscape print: ItemNo 900 and above is skipped, and the
                     ' recordset is advanced before continuing.
-                    If 900 <= ValFS(CStr(rs2.Item("ItemNo") & "")) Then
+                    If 900 <= ValFS(rs2.Item("ItemNo") & "") Then
                         rs2.MoveNext()
                         Continue Do
                     End If
@@ -667,9 +667,9 @@ L1:
                     If vPrice2 = 0 Or vPrice2 = 0.01 Then vPrice2 = ""
                     If vPrice3 = 0 Or vPrice3 = 0.01 Then vPrice3 = ""
 
-                    vItemType = CStr(rs2.Item("ItemType") & "")
+                    vItemType = rs2.Item("ItemType") & ""
                     If chkPrintType.Checked Then
-                        vKPType = CStr(rs2.Item("KPType") & "")
+                        vKPType = rs2.Item("KPType") & ""
 
                         If Not GetCodeDscp("KPTYPE", CStr(vKPType), vKP) Then
                             vKP1 = vKPType
@@ -709,15 +709,15 @@ L1:
                     Select Case vItemType
                         Case "S1", "SN", "MM"
                             vSQL = "Select * From MenuItem"
-                            vSQL &= " Where TypeNo >= " & Val("2101")
+                            vSQL &= " Where TypeNo >= " & 2101
                             vSQL &= "   and Remark = " & QuotStr(CStr(vItemName))
                             vSQL &= " order by TypeNo, CtrlFlag, itemno"
                             rs = goFC.Execute(vSQL)
                             Do While Not rs.EOF
-                                vSubName = CStr(rs.Item("ItemName") & "")
-                                vSubType = CStr(rs.Item("ItemType") & "")
-                                vSubPrice = CStr(rs.Item("Price1") & "")
-                                vSubKP = CStr(rs.Item("KPType") & "")
+                                vSubName = rs.Item("ItemName") & ""
+                                vSubType = rs.Item("ItemType") & ""
+                                vSubPrice = rs.Item("Price1") & ""
+                                vSubKP = rs.Item("KPType") & ""
                                 '-- Item
                                 s = ""
                                 s = s & vSubName & "#"
@@ -868,8 +868,8 @@ L1:
                 vspr.AddFGLine(ss)
 
                 Do While Not rs.EOF
-                    vItemName = CStr(rs.Item("ItemName") & "")
-                    vItemCode = CStr(rs.Item("ItemCode") & "")
+                    vItemName = rs.Item("ItemName") & ""
+                    vItemCode = rs.Item("ItemCode") & ""
                     sLine = vItemName & "#" & vItemCode & ";"
                     .AddTable(CStr(sf), CStr(ss), CStr(sLine), "", "", True)
                     vspr.AddFGLine(sLine)
