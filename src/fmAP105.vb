@@ -4,7 +4,7 @@ Public Class fmAP105
     ''' <summary>
     ''' This version text is shown in lblMsg and written to the log at start-up.
     ''' </summary>
-    Dim msVER_ID As String = "U" & "." & "211227"
+    Dim msVER_ID As String = "U.211227"
     Const mcAUTONOTE_TYPE As Integer = 1001
 
     Private FFGITEM As FitsGrid
@@ -168,7 +168,7 @@ L1:
         End
     End Sub
 
-    Private Sub fmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub fmAP105_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
     End Sub
 
     Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
